@@ -381,7 +381,8 @@ Public Class MainForm
     Private Sub grid1_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles grid1.CellClick
 
         Dim bldg As String
-        bldg = grid1.SelectedCells(0).Value
+        ' The clicked cell comes from e: Mono raises CellClick before it selects that cell.
+        bldg = grid1(e.ColumnIndex, e.RowIndex).Value
         txBldg.Text = bldg
 
     End Sub
