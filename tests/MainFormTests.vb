@@ -50,6 +50,14 @@ Public Class MainFormTests
         f.txBldg.Text = bldg
     End Sub
 
+    Private Sub ClickEach(status As String, ParamArray buttons() As Button)
+        For Each button In buttons
+            f.ToolStripStatusLabel1.Text = ""
+            button.PerformClick()
+            Assert.Equal(status, f.ToolStripStatusLabel1.Text)
+        Next
+    End Sub
+
     ''' <summary>Clicks Clear DB and answers its questions in turn; returns how many were asked.</summary>
     Private Function ClearDB(ParamArray answers() As String) As Integer
         Dim asked = 0
@@ -157,14 +165,9 @@ Public Class MainFormTests
     Public Sub EmptyRowColumnOrBuildingStoresNothing()
         Start()
         Edit("", "bank")
-        For Each button In {f.Button1, f.Button3}
-            f.ToolStripStatusLabel1.Text = ""
-            button.PerformClick()
-            Assert.Equal("Status : Empty Row/Column and/or Building", f.ToolStripStatusLabel1.Text)
-        Next
+        ClickEach("Status : Empty Row/Column and/or Building", f.Button1, f.Button3)
         Edit("212", "")
-        f.Button1.PerformClick()
-        Assert.Equal("Status : Empty Row/Column and/or Building", f.ToolStripStatusLabel1.Text)
+        ClickEach("Status : Empty Row/Column and/or Building", f.Button1)
         Assert.Empty(Query("select * from Greywood"))
     End Sub
 
@@ -172,15 +175,10 @@ Public Class MainFormTests
     Public Sub NameWithoutLowerCaseOrRowThatIsNoNumberIsInvalid()
         Start("insert into Greywood values (23, 'BANK')")
         Edit("212", "BANK")
-        For Each button In {f.Button1, f.Button3}
-            f.ToolStripStatusLabel1.Text = ""
-            button.PerformClick()
-            Assert.Equal("Status : Invalid Row/Column and/or Building", f.ToolStripStatusLabel1.Text)
-        Next
+        ClickEach("Status : Invalid Row/Column and/or Building", f.Button1, f.Button3)
         f.txBldg.Text = "bank"
         f.txRow.Text = "x"
-        f.Button1.PerformClick()
-        Assert.Equal("Status : Invalid Row/Column and/or Building", f.ToolStripStatusLabel1.Text)
+        ClickEach("Status : Invalid Row/Column and/or Building", f.Button1)
         Assert.Equal({"23 BANK"}, Query("select * from Greywood"))
     End Sub
 
