@@ -16,12 +16,11 @@ Public Class MainFormTests
         If f IsNot Nothing Then f.Dispose()
     End Sub
 
-    Private Function Start(Optional seed As String = "") As MainForm
+    Private Sub Start(Optional seed As String = "")
         If seed <> "" Then Query(seed)
         f = New MainForm()
         f.Show()
-        Return f
-    End Function
+    End Sub
 
     Private Function Query(sql As String) As List(Of String)
         Dim rows As New List(Of String)
