@@ -48,12 +48,15 @@ Public Class MainForm
             Dim strConn As New SQLiteConnection("Data Source=" & dbFile)
             Dim strCmd As New SQLiteCommand
             strConn.Open()
-            strCmd.Connection = strConn
-            ' Table names are the city names without spaces, e.g. "West Moledale" becomes
-            ' WestMoledale. Names already in bldgAC are skipped.
-            strCmd.CommandText = "insert into bldgAC select bldg from " & RemoveWhitespace(CityNames(x)) & " where not exists(select bldg from bldgac where bldgac.bldg = " & RemoveWhitespace(CityNames(x)) & ".bldg)"
-            strCmd.ExecuteNonQuery()
-            strConn.Close()
+            Try
+                strCmd.Connection = strConn
+                ' Table names are the city names without spaces, e.g. "West Moledale" becomes
+                ' WestMoledale. Names already in bldgAC are skipped.
+                strCmd.CommandText = "insert into bldgAC select bldg from " & RemoveWhitespace(CityNames(x)) & " where not exists(select bldg from bldgac where bldgac.bldg = " & RemoveWhitespace(CityNames(x)) & ".bldg)"
+                strCmd.ExecuteNonQuery()
+            Finally
+                strConn.Close()
+            End Try
 
         Next
     End Sub
@@ -79,12 +82,15 @@ Public Class MainForm
         Dim strCmd As New SQLiteCommand
         Dim dReader As SQLiteDataReader
         strConn.Open()
-        strCmd.Connection = strConn
-        strCmd.CommandText = "Select * from bldgAC"
-        dReader = strCmd.ExecuteReader
-        dtbldgAC.Load(dReader)
-        dReader.Close()
-        strConn.Close()
+        Try
+            strCmd.Connection = strConn
+            strCmd.CommandText = "Select * from bldgAC"
+            dReader = strCmd.ExecuteReader
+            dtbldgAC.Load(dReader)
+            dReader.Close()
+        Finally
+            strConn.Close()
+        End Try
 
         '--Populate Each City with Suggested Names--
         For i As Integer = 0 To dtbldgAC.Rows.Count - 1
@@ -111,17 +117,20 @@ Public Class MainForm
                     Dim strCmd As New SQLiteCommand
                     Dim dReader As SQLiteDataReader
                     sqliteConn.Open()
-                    strCmd.CommandText = "insert into bldgAC select bldg from " & RemoveWhitespace(CityNames(cityNum)) & " where not exists(select bldg from bldgac where bldgac.bldg = " & RemoveWhitespace(CityNames(cityNum)) & ".bldg)"
-                    sqliteConn.Close()
-                    sqliteConn.Open()
-                    strCmd.Connection = sqliteConn
-                    ' cityRC is the 1-based row followed by the column, two digits while both stay
-                    ' 1 to 6: rw = 1, cl = 2 gives 23, the same form addItemsToDB stores.
-                    strCmd.CommandText = "Select bldg from " & RemoveWhitespace(CityNames(cityNum)) & " where cityRC=" & (1 + rw).ToString & (1 + cl).ToString
-                    dReader = strCmd.ExecuteReader
-                    dtBldgTooltip.Load(dReader)
-                    dReader.Close()
-                    sqliteConn.Close()
+                    Try
+                        strCmd.CommandText = "insert into bldgAC select bldg from " & RemoveWhitespace(CityNames(cityNum)) & " where not exists(select bldg from bldgac where bldgac.bldg = " & RemoveWhitespace(CityNames(cityNum)) & ".bldg)"
+                        sqliteConn.Close()
+                        sqliteConn.Open()
+                        strCmd.Connection = sqliteConn
+                        ' cityRC is the 1-based row followed by the column, two digits while both stay
+                        ' 1 to 6: rw = 1, cl = 2 gives 23, the same form addItemsToDB stores.
+                        strCmd.CommandText = "Select bldg from " & RemoveWhitespace(CityNames(cityNum)) & " where cityRC=" & (1 + rw).ToString & (1 + cl).ToString
+                        dReader = strCmd.ExecuteReader
+                        dtBldgTooltip.Load(dReader)
+                        dReader.Close()
+                    Finally
+                        sqliteConn.Close()
+                    End Try
 
                     '--Add Buildings Found into Tooltip Text--
                     For i = 0 To dtBldgTooltip.Rows.Count - 1
@@ -146,12 +155,15 @@ Public Class MainForm
             Dim strCmd As New SQLiteCommand
             Dim dReader As SQLiteDataReader
             strConn.Open()
-            strCmd.Connection = strConn
-            strCmd.CommandText = "Select * from " & RemoveWhitespace(CityNames(cityNum)) & " order by cityRC asc"
-            dReader = strCmd.ExecuteReader
-            dtMapCode.Load(dReader)
-            dReader.Close()
-            strConn.Close()
+            Try
+                strCmd.Connection = strConn
+                strCmd.CommandText = "Select * from " & RemoveWhitespace(CityNames(cityNum)) & " order by cityRC asc"
+                dReader = strCmd.ExecuteReader
+                dtMapCode.Load(dReader)
+                dReader.Close()
+            Finally
+                strConn.Close()
+            End Try
 
             'Add With Building
             For r = 0 To dtMapCode.Rows.Count - 1
@@ -171,13 +183,16 @@ Public Class MainForm
         Dim strCmd As New SQLiteCommand
         Dim dReader As SQLiteDataReader
         strConn.Open()
-        strCmd.Connection = strConn
-        '--Replace cityName's White Space
-        strCmd.CommandText = "Select * from """ & RemoveWhitespace(cityName).Replace("""", """""") & """ order by cityRC asc"
-        dReader = strCmd.ExecuteReader
-        dtDBview.Load(dReader)
-        dReader.Close()
-        strConn.Close()
+        Try
+            strCmd.Connection = strConn
+            '--Replace cityName's White Space
+            strCmd.CommandText = "Select * from """ & RemoveWhitespace(cityName).Replace("""", """""") & """ order by cityRC asc"
+            dReader = strCmd.ExecuteReader
+            dtDBview.Load(dReader)
+            dReader.Close()
+        Finally
+            strConn.Close()
+        End Try
         grid1.DataSource = dtDBview
 
     End Sub
@@ -421,10 +436,6 @@ Public Class MainForm
         lbCity.Top = ComboBox1.Top + (ComboBox1.Height / 4)
         lbBldg.Top = txBldg.Top + (txBldg.Height / 4)
 
-        grid1.Top = rbSearch.Top + rbSearch.Height + 8
-        ' Ends the grid level with the bottom edge of the last city's last row.
-        grid1.Height = cityBlocks(11, 5, 5).Top + cityBlocks(11, 5, 5).Height - grid1.Top
-
 
         Button2.Top = Button1.Top
         Button1.Width = Button3.Width
@@ -435,6 +446,9 @@ Public Class MainForm
         rbSearch.Left = Button1.Left
         rbEdit.Top = Button1.Top + Button1.Height + 4
         rbEdit.Left = Button3.Left
+        grid1.Top = rbSearch.Top + rbSearch.Height + 8
+        ' Ends the grid level with the bottom edge of the last city's last row.
+        grid1.Height = cityBlocks(11, 5, 5).Top + cityBlocks(11, 5, 5).Height - grid1.Top
         lbColumn.Left = txColumn.Left - 4 - lbColumn.Width
 
         Me.Width = searchtb.Left + searchtb.Width + 27
@@ -452,19 +466,20 @@ Public Class MainForm
             Dim strConn As New SQLiteConnection("Data Source=" & dbFile)
 
             strConn.Open()
-
-            Dim strCmd As New SQLiteCommand
-            strCmd.Connection = strConn
-            '--Replace cityName's White Space
-            strCmd.CommandText = "insert into """ & RemoveWhitespace(ComboBox1.Text).Replace("""", """""") & """ (cityRC,bldg) VALUES (@cityRC,@bldg)"
-            ' Same cityRC form as the tooltip and search codes: row "2" and column "3" give "23".
-            strCmd.Parameters.AddWithValue("@cityRC", (txRow.Text & txColumn.Text))
-            ' Lower-casing first matters because ToTitleCase leaves all-capital words as they are;
-            ' "bANK of x" becomes "Bank Of X".
-            strCmd.Parameters.AddWithValue("@bldg", Thread.CurrentThread.CurrentCulture.TextInfo.ToTitleCase(txBldg.Text.ToLower()))
-            strCmd.ExecuteNonQuery()
-
-            strConn.Close()
+            Try
+                Dim strCmd As New SQLiteCommand
+                strCmd.Connection = strConn
+                '--Replace cityName's White Space
+                strCmd.CommandText = "insert into """ & RemoveWhitespace(ComboBox1.Text).Replace("""", """""") & """ (cityRC,bldg) VALUES (@cityRC,@bldg)"
+                ' Same cityRC form as the tooltip and search codes: row "2" and column "3" give "23".
+                strCmd.Parameters.AddWithValue("@cityRC", (txRow.Text & txColumn.Text))
+                ' Lower-casing first matters because ToTitleCase leaves all-capital words as they are;
+                ' "bANK of x" becomes "Bank Of X".
+                strCmd.Parameters.AddWithValue("@bldg", Thread.CurrentThread.CurrentCulture.TextInfo.ToTitleCase(txBldg.Text.ToLower()))
+                strCmd.ExecuteNonQuery()
+            Finally
+                strConn.Close()
+            End Try
 
             ToolStripStatusLabel1.Text = "Status : Added " & Thread.CurrentThread.CurrentCulture.TextInfo.ToTitleCase(txBldg.Text.ToLower()) & " To " & ComboBox1.Text
             generateMapCodes()
@@ -484,28 +499,30 @@ Public Class MainForm
             Dim strConn As New SQLiteConnection("Data Source=" & dbFile)
 
             strConn.Open()
+            Try
+                Dim strCmd As New SQLiteCommand
+                strCmd.Connection = strConn
 
-            Dim strCmd As New SQLiteCommand
-            strCmd.Connection = strConn
 
+                ' The name leaves the suggestion table here, but generateAutoComplete at the end
+                ' copies every city table back in, so it returns if it still stands in any block.
+                strCmd.CommandText = "delete from bldgAC where bldg=@bldg"
+                strCmd.Parameters.AddWithValue("@bldg", Thread.CurrentThread.CurrentCulture.TextInfo.ToTitleCase(txBldg.Text.ToLower()))
+                strCmd.ExecuteNonQuery()
+                strConn.Close()
 
-            ' The name leaves the suggestion table here, but generateAutoComplete at the end
-            ' copies every city table back in, so it returns if it still stands in any block.
-            strCmd.CommandText = "delete from bldgAC where bldg=@bldg"
-            strCmd.Parameters.AddWithValue("@bldg", Thread.CurrentThread.CurrentCulture.TextInfo.ToTitleCase(txBldg.Text.ToLower()))
-            strCmd.ExecuteNonQuery()
-            strConn.Close()
+                strConn.Open()
+                strCmd.Connection = strConn
 
-            strConn.Open()
-            strCmd.Connection = strConn
+                '--Replace cityName's White Space
+                strCmd.CommandText = "delete from """ & RemoveWhitespace(ComboBox1.Text).Replace("""", """""") & """ where cityRC=@cityRC And bldg=@bldg"
 
-            '--Replace cityName's White Space
-            strCmd.CommandText = "delete from """ & RemoveWhitespace(ComboBox1.Text).Replace("""", """""") & """ where cityRC=@cityRC And bldg=@bldg"
-
-            strCmd.Parameters.AddWithValue("@cityRC", (txRow.Text & txColumn.Text))
-            strCmd.Parameters.AddWithValue("@bldg", Thread.CurrentThread.CurrentCulture.TextInfo.ToTitleCase(txBldg.Text.ToLower()))
-            strCmd.ExecuteNonQuery()
-            strConn.Close()
+                strCmd.Parameters.AddWithValue("@cityRC", (txRow.Text & txColumn.Text))
+                strCmd.Parameters.AddWithValue("@bldg", Thread.CurrentThread.CurrentCulture.TextInfo.ToTitleCase(txBldg.Text.ToLower()))
+                strCmd.ExecuteNonQuery()
+            Finally
+                strConn.Close()
+            End Try
 
             ToolStripStatusLabel1.Text = "Status : Removed " & Thread.CurrentThread.CurrentCulture.TextInfo.ToTitleCase(txBldg.Text.ToLower()) & " From " & ComboBox1.Text
             generateMapCodes()
@@ -554,15 +571,18 @@ Public Class MainForm
             Dim strCmd As New SQLiteCommand
             Dim dReader As SQLiteDataReader
             strConn.Open()
-            strCmd.Connection = strConn
-            '--Replace cityName's White Space
-            strCmd.CommandText = "delete from " & RemoveWhitespace(CityNames(cityNum))
-            ' Deletes every row of every city table. bldgAC is left as is, so suggestions remain
-            ' after a clear.
-            dReader = strCmd.ExecuteReader
-            dtMapCode.Load(dReader)
-            dReader.Close()
-            strConn.Close()
+            Try
+                strCmd.Connection = strConn
+                '--Replace cityName's White Space
+                strCmd.CommandText = "delete from " & RemoveWhitespace(CityNames(cityNum))
+                ' Deletes every row of every city table. bldgAC is left as is, so suggestions remain
+                ' after a clear.
+                dReader = strCmd.ExecuteReader
+                dtMapCode.Load(dReader)
+                dReader.Close()
+            Finally
+                strConn.Close()
+            End Try
         Next
     End Sub
 
