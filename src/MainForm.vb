@@ -48,15 +48,12 @@ Public Class MainForm
             Dim strConn As New SQLiteConnection("Data Source=" & dbFile)
             Dim strCmd As New SQLiteCommand
             strConn.Open()
-            Try
-                strCmd.Connection = strConn
-                ' Table names are the city names without spaces, e.g. "West Moledale" becomes
-                ' WestMoledale. Names already in bldgAC are skipped.
-                strCmd.CommandText = "insert into bldgAC select bldg from " & RemoveWhitespace(CityNames(x)) & " where not exists(select bldg from bldgac where bldgac.bldg = " & RemoveWhitespace(CityNames(x)) & ".bldg)"
-                strCmd.ExecuteNonQuery()
-            Finally
-                strConn.Close()
-            End Try
+            strCmd.Connection = strConn
+            ' Table names are the city names without spaces, e.g. "West Moledale" becomes
+            ' WestMoledale. Names already in bldgAC are skipped.
+            strCmd.CommandText = "insert into bldgAC select bldg from " & RemoveWhitespace(CityNames(x)) & " where not exists(select bldg from bldgac where bldgac.bldg = " & RemoveWhitespace(CityNames(x)) & ".bldg)"
+            strCmd.ExecuteNonQuery()
+            strConn.Close()
 
         Next
     End Sub
@@ -82,15 +79,12 @@ Public Class MainForm
         Dim strCmd As New SQLiteCommand
         Dim dReader As SQLiteDataReader
         strConn.Open()
-        Try
-            strCmd.Connection = strConn
-            strCmd.CommandText = "Select * from bldgAC"
-            dReader = strCmd.ExecuteReader
-            dtbldgAC.Load(dReader)
-            dReader.Close()
-        Finally
-            strConn.Close()
-        End Try
+        strCmd.Connection = strConn
+        strCmd.CommandText = "Select * from bldgAC"
+        dReader = strCmd.ExecuteReader
+        dtbldgAC.Load(dReader)
+        dReader.Close()
+        strConn.Close()
 
         '--Populate Each City with Suggested Names--
         For i As Integer = 0 To dtbldgAC.Rows.Count - 1
@@ -117,20 +111,17 @@ Public Class MainForm
                     Dim strCmd As New SQLiteCommand
                     Dim dReader As SQLiteDataReader
                     sqliteConn.Open()
-                    Try
-                        strCmd.CommandText = "insert into bldgAC select bldg from " & RemoveWhitespace(CityNames(cityNum)) & " where not exists(select bldg from bldgac where bldgac.bldg = " & RemoveWhitespace(CityNames(cityNum)) & ".bldg)"
-                        sqliteConn.Close()
-                        sqliteConn.Open()
-                        strCmd.Connection = sqliteConn
-                        ' cityRC is the 1-based row followed by the column, two digits while both stay
-                        ' 1 to 6: rw = 1, cl = 2 gives 23, the same form addItemsToDB stores.
-                        strCmd.CommandText = "Select bldg from " & RemoveWhitespace(CityNames(cityNum)) & " where cityRC=" & (1 + rw).ToString & (1 + cl).ToString
-                        dReader = strCmd.ExecuteReader
-                        dtBldgTooltip.Load(dReader)
-                        dReader.Close()
-                    Finally
-                        sqliteConn.Close()
-                    End Try
+                    strCmd.CommandText = "insert into bldgAC select bldg from " & RemoveWhitespace(CityNames(cityNum)) & " where not exists(select bldg from bldgac where bldgac.bldg = " & RemoveWhitespace(CityNames(cityNum)) & ".bldg)"
+                    sqliteConn.Close()
+                    sqliteConn.Open()
+                    strCmd.Connection = sqliteConn
+                    ' cityRC is the 1-based row followed by the column, two digits while both stay
+                    ' 1 to 6: rw = 1, cl = 2 gives 23, the same form addItemsToDB stores.
+                    strCmd.CommandText = "Select bldg from " & RemoveWhitespace(CityNames(cityNum)) & " where cityRC=" & (1 + rw).ToString & (1 + cl).ToString
+                    dReader = strCmd.ExecuteReader
+                    dtBldgTooltip.Load(dReader)
+                    dReader.Close()
+                    sqliteConn.Close()
 
                     '--Add Buildings Found into Tooltip Text--
                     For i = 0 To dtBldgTooltip.Rows.Count - 1
@@ -155,15 +146,12 @@ Public Class MainForm
             Dim strCmd As New SQLiteCommand
             Dim dReader As SQLiteDataReader
             strConn.Open()
-            Try
-                strCmd.Connection = strConn
-                strCmd.CommandText = "Select * from " & RemoveWhitespace(CityNames(cityNum)) & " order by cityRC asc"
-                dReader = strCmd.ExecuteReader
-                dtMapCode.Load(dReader)
-                dReader.Close()
-            Finally
-                strConn.Close()
-            End Try
+            strCmd.Connection = strConn
+            strCmd.CommandText = "Select * from " & RemoveWhitespace(CityNames(cityNum)) & " order by cityRC asc"
+            dReader = strCmd.ExecuteReader
+            dtMapCode.Load(dReader)
+            dReader.Close()
+            strConn.Close()
 
             'Add With Building
             For r = 0 To dtMapCode.Rows.Count - 1
@@ -183,16 +171,13 @@ Public Class MainForm
         Dim strCmd As New SQLiteCommand
         Dim dReader As SQLiteDataReader
         strConn.Open()
-        Try
-            strCmd.Connection = strConn
-            '--Replace cityName's White Space
-            strCmd.CommandText = "Select * from """ & RemoveWhitespace(cityName).Replace("""", """""") & """ order by cityRC asc"
-            dReader = strCmd.ExecuteReader
-            dtDBview.Load(dReader)
-            dReader.Close()
-        Finally
-            strConn.Close()
-        End Try
+        strCmd.Connection = strConn
+        '--Replace cityName's White Space
+        strCmd.CommandText = "Select * from """ & RemoveWhitespace(cityName).Replace("""", """""") & """ order by cityRC asc"
+        dReader = strCmd.ExecuteReader
+        dtDBview.Load(dReader)
+        dReader.Close()
+        strConn.Close()
         grid1.DataSource = dtDBview
 
     End Sub
@@ -571,18 +556,15 @@ Public Class MainForm
             Dim strCmd As New SQLiteCommand
             Dim dReader As SQLiteDataReader
             strConn.Open()
-            Try
-                strCmd.Connection = strConn
-                '--Replace cityName's White Space
-                strCmd.CommandText = "delete from " & RemoveWhitespace(CityNames(cityNum))
-                ' Deletes every row of every city table. bldgAC is left as is, so suggestions remain
-                ' after a clear.
-                dReader = strCmd.ExecuteReader
-                dtMapCode.Load(dReader)
-                dReader.Close()
-            Finally
-                strConn.Close()
-            End Try
+            strCmd.Connection = strConn
+            '--Replace cityName's White Space
+            strCmd.CommandText = "delete from " & RemoveWhitespace(CityNames(cityNum))
+            ' Deletes every row of every city table. bldgAC is left as is, so suggestions remain
+            ' after a clear.
+            dReader = strCmd.ExecuteReader
+            dtMapCode.Load(dReader)
+            dReader.Close()
+            strConn.Close()
         Next
     End Sub
 

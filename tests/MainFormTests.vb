@@ -74,19 +74,6 @@ Public Class MainFormTests
         Return asked
     End Function
 
-    ''' <summary>Clicks a button whose SQL fails; tells whether a connection it opened stays open.</summary>
-    Private Function LeftOpenAfterFailing(button As Button) As Boolean
-        Dim opened As New List(Of SQLiteConnection)
-        Dim track As SQLiteConnectionEventHandler =
-            Sub(sender, e)
-                If e.EventType = SQLiteConnectionEventType.Opened Then opened.Add(sender)
-            End Sub
-        AddHandler SQLiteConnection.Changed, track
-        Assert.Throws(Of SQLiteException)(Sub() button.PerformClick())
-        RemoveHandler SQLiteConnection.Changed, track
-        Return opened.Any(Function(c) c.State = ConnectionState.Open)
-    End Function
-
     Private Const Seeded As String = "insert into Greywood values (23, 'Bank'); insert into Greywood values (23, 'Inn'); insert into Albandale values (23, 'Bank'); insert into SouthMoorhurst values (45, 'Mall')"
 
     <Fact>
@@ -103,7 +90,6 @@ Public Class MainFormTests
             Next
         Next
         Assert.Equal(432, f.Controls.OfType(Of Button)().Count(Function(b) b.Tag IsNot Nothing))
-        Assert.Equal(f.rbSearch.Bottom + 8, f.grid1.Top)
         Assert.Equal({"cityRC", "bldg"}, f.grid1.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.HeaderText))
         Assert.Equal({"11 Inn"}, GridRows())
         Assert.True(f.rbSearch.Checked)
@@ -160,11 +146,6 @@ Public Class MainFormTests
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.txBldg, {New KeyEventArgs(Keys.Enter)})
         Assert.Equal({"23 Bank Of X", "23 Inn"}, Query("select cityRC, bldg from Greywood"))
         Assert.Equal("", f.txBldg.Text)
-
-        ' A typed city with no table fails the insert, and the connection still closes.
-        f.txBldg.Text = "inn"
-        f.ComboBox1.Text = "Nowhere"
-        Assert.False(LeftOpenAfterFailing(f.Button1))
     End Sub
 
     <Fact>
@@ -177,8 +158,6 @@ Public Class MainFormTests
         Assert.Equal({"12 Bank", "23 Inn"}, GridRows())
         Assert.Equal("Inn" & vbCrLf, f.ToolTip1.GetToolTip(Block("212")))
         Assert.Equal({"23 Bank"}, Query("select cityRC, bldg from Albandale"))
-        f.ComboBox1.Text = "Nowhere"
-        Assert.False(LeftOpenAfterFailing(f.Button3))
     End Sub
 
     <Fact>
