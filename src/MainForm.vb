@@ -380,10 +380,8 @@ Public Class MainForm
 
     Private Sub grid1_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles grid1.CellClick
 
-        Dim bldg As String
         ' The clicked cell comes from e: Mono raises CellClick before it selects that cell.
-        bldg = grid1(e.ColumnIndex, e.RowIndex).Value
-        txBldg.Text = bldg
+        txBldg.Text = grid1(e.ColumnIndex, e.RowIndex).Value
 
     End Sub
 
@@ -528,14 +526,12 @@ Public Class MainForm
             For rw = 0 To 5
                 For cl = 0 To 5
 
-                    Dim lenBuffer As Integer
-                    lenBuffer = Len(searchtb.Text)
                     ' A block matches when the typed text is the start of one of its buildings,
                     ' e.g. "ba" finds "Greywood23bank". Each mapCodes entry holds only its own
                     ' city's name, so only blocks of the city in ComboBox1 can turn yellow.
                     ' Contains is case-sensitive, so the city part must be spelled as in
                     ' CityNames. An empty search box turns every block grey.
-                    If mapCodes(cityNum).Contains(RemoveWhitespace(ComboBox1.Text) & (1 + rw).ToString & (1 + cl).ToString & searchtb.Text.ToLower) And lenBuffer > 0 Then
+                    If mapCodes(cityNum).Contains(RemoveWhitespace(ComboBox1.Text) & (1 + rw).ToString & (1 + cl).ToString & searchtb.Text.ToLower) And Len(searchtb.Text) > 0 Then
                         cityBlocks(cityNum, rw, cl).BackColor = Color.Yellow
                     Else
                         cityBlocks(cityNum, rw, cl).BackColor = Color.DarkGray
