@@ -356,10 +356,10 @@ Public Class MainForm
             Next
         Next
     End Sub
-    Private Function isAlpha(letterChar As String) As Boolean
+    Private Function hasLowerCaseLetter(input As String) As Boolean
         ' True when at least one lowercase ASCII letter appears anywhere, so "Bank" passes while
         ' "BANK" or "123" fail.
-        Return Regex.IsMatch(letterChar, "[a-z]")
+        Return Regex.IsMatch(input, "[a-z]")
     End Function
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         addItemsToDB()
@@ -441,7 +441,7 @@ Public Class MainForm
         If txRow.Text = "" Or txBldg.Text = "" Or txColumn.Text = "" Then
             ToolStripStatusLabel1.Text = "Status : Empty Row/Column and/or Building"
             My.Computer.Audio.PlaySystemSound(System.Media.SystemSounds.Asterisk)
-        ElseIf IsNumeric(txRow.Text) = False Or isAlpha(txBldg.Text) = False Or IsNumeric(txColumn.Text) = False Then
+        ElseIf IsNumeric(txRow.Text) = False Or hasLowerCaseLetter(txBldg.Text) = False Or IsNumeric(txColumn.Text) = False Then
             ToolStripStatusLabel1.Text = "Status : Invalid Row/Column and/or Building"
             My.Computer.Audio.PlaySystemSound(System.Media.SystemSounds.Asterisk)
         Else
@@ -475,7 +475,7 @@ Public Class MainForm
         If txRow.Text = "" Or txBldg.Text = "" Or txColumn.Text = "" Then
             ToolStripStatusLabel1.Text = "Status : Empty Row/Column and/or Building"
             My.Computer.Audio.PlaySystemSound(System.Media.SystemSounds.Asterisk)
-        ElseIf IsNumeric(txRow.Text) = False Or isAlpha(txBldg.Text) = False Or IsNumeric(txColumn.Text) = False Then
+        ElseIf IsNumeric(txRow.Text) = False Or hasLowerCaseLetter(txBldg.Text) = False Or IsNumeric(txColumn.Text) = False Then
             ToolStripStatusLabel1.Text = "Status : Invalid Row/Column and/or Building"
             My.Computer.Audio.PlaySystemSound(System.Media.SystemSounds.Asterisk)
         Else
